@@ -5,6 +5,7 @@ Namespace ASP
     ''' </summary>
     Public Class ns_patientmenu_aspx
         Inherits Global.NS_PatientMenu
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
