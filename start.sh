@@ -39,7 +39,7 @@ setsid nohup fastcgi-mono-server4 /applications=/:"$WEB_ROOT" /socket=tcp:127.0.
     > "$RUN/fastcgi.log" 2>&1 < /dev/null & echo $! > "$RUN/fastcgi.pid"
 nginx -p "$RUN" -e "$RUN/nginx-error.log" -c "$RUN/nginx.conf"
 for _ in $(seq 60); do
-    curl -s -o /dev/null "http://127.0.0.1:$PORT/Login.aspx" && break
+    curl -sf -o /dev/null "http://127.0.0.1:$PORT/Login.aspx" && break
     sleep 1
 done
 
