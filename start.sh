@@ -18,9 +18,9 @@ dotnet build src/App.vbproj -nologo -v:q
 # PostgreSQL: the first cluster, a login role for the site, and the database made anew.
 read -r pg_version pg_cluster pg_port _ < <(pg_lsclusters -h | head -n 1)
 pg_ctlcluster "$pg_version" "$pg_cluster" start 2>/dev/null || true
-psql_() { su postgres -c "psql -q -v ON_ERROR_STOP=1 -p $pg_port $*"; }
-psql_ "-c \"DO \\\$\\\$BEGIN CREATE ROLE nursestation LOGIN PASSWORD 'nursestation'; EXCEPTION WHEN duplicate_object THEN NULL; END\\\$\\\$\""
-psql_ "-c 'DROP DATABASE IF EXISTS $DB WITH (FORCE)' -c 'CREATE DATABASE $DB OWNER nursestation'"
+psql_() { runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 -p "$pg_port" "$@"; }
+psql_ -c "DO \$\$BEGIN CREATE ROLE nursestation LOGIN PASSWORD 'nursestation'; EXCEPTION WHEN duplicate_object THEN NULL; END\$\$"
+psql_ -c "DROP DATABASE IF EXISTS $DB WITH (FORCE)" -c "CREATE DATABASE $DB OWNER nursestation"
 export PGPASSWORD=nursestation
 psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -p "$pg_port" -U nursestation -d "$DB" -f src/Database/schema.sql
 if [ "$SAMPLE_DATA" = yes ]; then
