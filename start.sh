@@ -21,11 +21,9 @@ pg_ctlcluster "$pg_version" "$pg_cluster" start 2>/dev/null || true
 psql_() { runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 -p "$pg_port" "$@"; }
 psql_ -c "DO \$\$BEGIN CREATE ROLE nursestation LOGIN PASSWORD 'nursestation'; EXCEPTION WHEN duplicate_object THEN NULL; END\$\$"
 psql_ -c "DROP DATABASE IF EXISTS $DB WITH (FORCE)" -c "CREATE DATABASE $DB OWNER nursestation"
-export PGPASSWORD=nursestation
-psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -p "$pg_port" -U nursestation -d "$DB" -f src/Database/schema.sql
-if [ "$SAMPLE_DATA" = yes ]; then
-    psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -p "$pg_port" -U nursestation -d "$DB" -f src/Database/sample-data.sql
-fi
+sql=(-f src/Database/schema.sql)
+[ "$SAMPLE_DATA" = yes ] && sql+=(-f src/Database/sample-data.sql)
+PGPASSWORD=nursestation psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -p "$pg_port" -U nursestation -d "$DB" "${sql[@]}"
 
 # The site: stop what an earlier run left, then fastcgi-mono-server4 behind nginx.
 mkdir -p "$RUN"
