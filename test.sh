@@ -14,6 +14,6 @@ trap 'kill $(cat /tmp/nurse-station-8081/*.pid) 2>/dev/null || true' EXIT
 
 dotnet build tests/Tests.vbproj -nologo -v:q
 runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.16.3" -name nunit3-console.exe)
-SITE_URL=http://127.0.0.1:8081 LOG_FILE="$root/App_Data/NurseStation.log" \
+SITE_URL=http://127.0.0.1:8081 \
 DB_CONNECTION="Host=127.0.0.1;Port=5432;Database=nursestation_test;Username=nursestation;Password=nursestation" \
     mono "$runner" tests/bin/Tests.dll --noresult

@@ -22,7 +22,7 @@ Partial Public Class NS_PatientMenu
             '----------------------------
             Dim PtInfoDt As DataTable
             PtInfoDt = PatientMgr.GetPatientById(Request("pt_no").ToString.Trim, "", "", "", "")
-            If Not PtInfoDt Is Nothing Then
+            If Not PtInfoDt Is Nothing AndAlso PtInfoDt.Rows.Count > 0 Then
                 If Not IsDBNull(PtInfoDt.Rows(0).Item("ptc_sex")) AndAlso PtInfoDt.Rows(0).Item("ptc_sex") = "F" Then IsFemale = True
             End If
 
@@ -94,7 +94,7 @@ Partial Public Class NS_PatientMenu
             If MenuDT.Rows.Count > 0 Then
                 menuContainer.InnerHtml = sb.ToString
             Else
-                menuContainer.InnerHtml = "<div style='margin-top:10px;padding-left:10px;font-size:12px;'>There is no menu available for you. You have no rights !<div>"
+                menuContainer.InnerHtml = "<div style='margin-top:10px;padding-left:10px;font-size:12px;'>There is no menu available for you. You have no rights !</div>"
             End If
             Done = True
         Catch ex As Exception
@@ -121,10 +121,10 @@ Partial Public Class NS_PatientMenu
             Dim PtNo = Request("pt_no")
             If PtNo.Length > 0 Then
                 pt_info = PatientMGR.GetPatientById(PtNo.Trim, "", "", "", "")
-                IPDetails = IPMgr.Get_IPAdmissDetails(Request("IPNo").ToString)
-                lblPatientId.InnerText = pt_info.Rows(0).Item("PT_NO")
-                lblid.InnerText = pt_info.Rows(0).Item("PT_NO")
-                If pt_info.Rows.Count > 0 Then
+                IPDetails = IPMgr.Get_IPAdmissDetails(Request("IPNo"))
+                If Not pt_info Is Nothing AndAlso pt_info.Rows.Count > 0 Then
+                    lblPatientId.InnerText = pt_info.Rows(0).Item("PT_NO")
+                    lblid.InnerText = pt_info.Rows(0).Item("PT_NO")
                     If Not IsDBNull(pt_info.Rows(0).Item("PTC_PTTYPE")) Then
                         If (pt_info.Rows(0).Item("PTC_PTTYPE") = "VI") Then
                             ImgVIP.Visible = True
@@ -132,9 +132,8 @@ Partial Public Class NS_PatientMenu
                             ImgVVIP.Visible = True
                         End If
                     End If
-                End If
                 lblPatientName.InnerText = StrConv(pt_info.Rows(0).Item("PTC_PTNAME"), vbProperCase) : lblname.InnerText = StrConv(pt_info.Rows(0).Item("PTC_PTNAME"), vbProperCase)
-                If (IPDetails IsNot Nothing AndAlso Not IsDBNull(IPDetails.Rows(0).Item("ISDONOR"))) Then
+                If (IPDetails IsNot Nothing AndAlso IPDetails.Rows.Count > 0 AndAlso Not IsDBNull(IPDetails.Rows(0).Item("ISDONOR"))) Then
                     If IPDetails.Rows(0).Item("ISDONOR") = "Y" Then
                         lblDonor.Visible = True
                         btnSetDonor.Visible = True
@@ -289,6 +288,7 @@ Partial Public Class NS_PatientMenu
                         End If
                     End If
                 End If
+                End If
             End If
             Dim Ns_Mngr As New Cylaza.Mediware.CAS.Domain.NurseStationBLL
 
@@ -340,7 +340,7 @@ Partial Public Class NS_PatientMenu
                     sbalgy.Append("<td style='padding-right:8px;vertical-align:top;border-bottom:1px solid rgb(230, 230, 230);color:gray;width:2%;'>" & i & ".")
                     sbalgy.Append("</td><td style='vertical-align:top;border-bottom:1px solid rgb(230, 230, 230);width:80%;white-space: pre-wrap;word-break: break-all;'>")
 
-                    sbalgy.Append(StrConv(dtRow.Item("GenericName") & IIf(IsDBNull(dtRow.Item("MedicineItem")), "", " (" & dtRow.Item("MedicineItem") & ") "), vbProperCase))
+                    sbalgy.Append(HttpUtility.HtmlEncode(StrConv(dtRow.Item("GenericName") & IIf(IsDBNull(dtRow.Item("MedicineItem")), "", " (" & dtRow.Item("MedicineItem") & ") "), vbProperCase)))
                     sbalgy.Append("</td></tr>")
                 Next
                 For Each dtRow As DataRow In Askedalergies.Select
@@ -351,7 +351,7 @@ Partial Public Class NS_PatientMenu
                     sbalgy.Append("<tr>")
                     sbalgy.Append("<td style='padding-right:8px;vertical-align:top;border-bottom:1px solid rgb(230, 230, 230);color:gray'>" & i & ".")
                     sbalgy.Append("</td><td style='vertical-align:top;border-bottom:1px solid rgb(230, 230, 230);white-space: pre-wrap;word-break: break-all;'>")
-                    sbalgy.Append(StrConv(dtRow.Item("ALGYTYPE") & " (" & dtRow.Item("OTHERALLERGY") & ") ", vbProperCase))
+                    sbalgy.Append(HttpUtility.HtmlEncode(StrConv(dtRow.Item("ALGYTYPE") & " (" & dtRow.Item("OTHERALLERGY") & ") ", vbProperCase)))
                     sbalgy.Append("</td></tr>")
                 Next
                 sbalgy.Append("</table>")
@@ -468,6 +468,7 @@ Partial Public Class NS_PatientMenu
 
         Catch ex As Exception
             objGenFunc.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            objGenFunc.RunScript(Me, "ShowError('Error','Error while saving remarks')", False)
         End Try
     End Function
     Protected Sub btnSetDonor_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSetDonor.ServerClick
@@ -493,7 +494,7 @@ Partial Public Class NS_PatientMenu
                 DonorType = "Y"
             End If
 
-            Dim IsMarkedasDonor As Boolean = PatientConsultObj.SetPatientAsDonor(Request("IPNo").ToString, DonorType)
+            Dim IsMarkedasDonor As Boolean = PatientConsultObj.SetPatientAsDonor(Request("IPNo"), DonorType)
             If IsMarkedasDonor Then
 
                 btnSetDonor.Visible = True

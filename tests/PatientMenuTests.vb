@@ -71,15 +71,17 @@ Public Class PatientMenuTests
                          TextOf("lblPatientAddress"), TextOf("lblPatientOccupation"), TextOf("txtRemarks"), TextOf("lblVisitDate")})
         Assert.AreEqual({"Anna Maria", "P1", "Female  A+/ 30Y 1M"}, {TextOf("lblname"), TextOf("lblid"), TextOf("lblAge")})
         Assert.AreEqual("/photos\PatientPhoto\p1.jpg", Attr("imgPhoto", "src"))
+        Browser.Send("/NS/PatientMenu.aspx?pt_no=P1")
+        Assert.AreEqual({"Anna Maria", "Female  A+/ 30Y 1M", "1 Main Road, Eastville, 600001"}, {TextOf("lblPatientName"), TextOf("lblPatientAge"), TextOf("lblPatientAddress")}, "no admission number")
     End Sub
 
     <Test>
     Public Sub AllergiesAreListedWithTheirCount()
         Site.Db("INSERT INTO patient_drug_allergy (pt_no, genericname, medicineitem) VALUES ('P1', 'PENICILLIN', 'AMOXIL'), ('P1', 'ASPIRIN', NULL)")
-        Site.Db("INSERT INTO patient_other_allergy (pt_no, algytype, otherallergy) VALUES ('P1', 'FOOD', 'PEANUTS')")
+        Site.Db("INSERT INTO patient_other_allergy (pt_no, algytype, otherallergy) VALUES ('P1', 'FOOD', 'PEANUTS <RAW> & SEEDS')")
         Dim Html As String = Browser.Open()
         StringAssert.Contains("Allergies ( 3 Nos. )", Html)
-        StringAssert.IsMatch("1\.</td><td[^>]*>Penicillin \(Amoxil\) </td>.*2\.</td><td[^>]*>Aspirin</td>.*3\.</td><td[^>]*>Food \(Peanuts\) </td>", Html)
+        StringAssert.IsMatch("1\.</td><td[^>]*>Penicillin \(Amoxil\) </td>.*2\.</td><td[^>]*>Aspirin</td>.*3\.</td><td[^>]*>Food \(Peanuts &lt;Raw&gt; &amp; Seeds\) </td>", Html)
     End Sub
 
     <Test>
@@ -231,10 +233,10 @@ Public Class PatientMenuTests
     End Sub
 
     <Test>
-    Public Sub UnknownPatientIsLoggedAndThePageStillAnswers()
-        Browser.Open("pt_no=P9")
+    Public Sub UnknownPatientStillGetsTheMenuAndTheOutletsPanels()
+        Site.Db("INSERT INTO outlet VALUES ('W3', 'Ward', 3)")
+        Browser.Open("pt_no=P9", "ou_code=W3")
         StringAssert.Contains(">Vitals</div>", Browser.Html)
-        StringAssert.Contains("Method : LoadPatientInfo , Exception: Object reference not set to an instance of an object Exception Path : /NS/PatientMenu.aspx?pt_no=P9",
-                              IO.File.ReadAllText(Environment.GetEnvironmentVariable("LOG_FILE")))
+        StringAssert.Contains("$('img','#divPinPatientInfo').click();", Browser.Html)
     End Sub
 End Class
